@@ -21,7 +21,7 @@ Partial Class Form1
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
         Me.Panel1 = New System.Windows.Forms.Panel
-        Me.WebBrowser1 = New System.Windows.Forms.WebBrowser
+        Me.WebBrowser1 = New InternetExplorer.WebBrowser
         Me.Splitter1 = New System.Windows.Forms.Splitter
         Me.Panel11 = New System.Windows.Forms.Panel
         Me.NumericUpDown1 = New System.Windows.Forms.NumericUpDown
@@ -151,7 +151,7 @@ Partial Class Form1
 
     End Sub
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
-    Friend WithEvents WebBrowser1 As System.Windows.Forms.WebBrowser
+    Friend WithEvents WebBrowser1 As InternetExplorer.WebBrowser
     Friend WithEvents Splitter1 As System.Windows.Forms.Splitter
     Friend WithEvents Panel11 As System.Windows.Forms.Panel
     Friend WithEvents Button2 As System.Windows.Forms.Button

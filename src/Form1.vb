@@ -120,7 +120,7 @@ Public Class Form1
             Return True
 
         Catch ex As Exception
-            MessageBox.Show("UserList.txt が見つからないか、読み込みに失敗しました。")
+            MessageBox.Show("UrlList.txt が見つからないか、読み込みに失敗しました。")
             Return False
         End Try
 
