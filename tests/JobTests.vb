@@ -36,7 +36,7 @@ Public Class Site
                                                   End SyncLock
                                               End Sub
         server.BeginOutputReadLine()
-        Do Until Requests.Count > 0
+        Do Until Requests.Count > 0 OrElse server.HasExited
             Threading.Thread.Sleep(50)
         Loop
     End Sub
