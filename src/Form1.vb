@@ -355,7 +355,9 @@ Public Class Form1
                 Button1.Enabled = True
                 Button2.Enabled = False
                 Button4.Enabled = True
-                WriteUserInfo()
+                ' Before any run, as at start, there is nothing to save, and the file from the last
+                ' run is kept.
+                If originalCurrentIndex >= 0 Then WriteUserInfo()
             End If
 
         Catch ex As Exception

@@ -83,8 +83,10 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub EmptyKeyStartsTheTrial_CountedOverStartsUpTo30()
+    Public Sub EmptyKeyStartsTheTrial_CountedOverStartsUpTo30_TheLastListIsKept()
+        File.WriteAllText(Path.Combine(dir, "UserList.txt"), "saved1" & vbCrLf)
         Assert.Contains("【試用版】", site.Run(dir, 30, "action=close", "--"))
+        Assert.Equal({"saved1"}, UserList())
         Dim config As String = Directory.GetFiles(dir, "user.config", SearchOption.AllDirectories).Single()
         Assert.Contains("<value>gjgvrjljls</value>", File.ReadAllText(config))
         ' 29 trial starts so far: the 30th still starts, the next one ends at once.
