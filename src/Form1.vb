@@ -49,6 +49,10 @@ Public Class Form1
     ''' </summary>
     Dim strText As String = vbCrLf
     Dim petaUrl As String = String.Empty
+    ''' <summary>
+    ''' The search page last reloaded without asking. If it fails again, the user is asked.
+    ''' </summary>
+    Dim reloadedUrl As String = String.Empty
     Dim nextUrlElem As mshtml.IHTMLElement = Nothing
     Dim collectUserCount As Integer = 0
 
@@ -538,12 +542,13 @@ Public Class Form1
                 collectCount = -1 Then
                 currentIndex = currentIndex - 1
                 Dim re As DialogResult
-                ' Below this index the same URL is reloaded without asking. From this index up the
-                ' user chooses. If they pick Ignore, existsNext stays False and DoNext moves on to
-                ' the next list entry.
-                If (currentIndex < 91300) Then
+                ' Below this index the same URL is reloaded once without asking. If it fails again,
+                ' or from this index up, the user chooses. If they pick Ignore, existsNext stays
+                ' False and DoNext moves on to the next list entry.
+                If (currentIndex < 91300) AndAlso reloadedUrl <> currentUrl Then
                     existsNext = True
                     petaUrl = currentUrl
+                    reloadedUrl = currentUrl
                 Else
                     re = MessageBox.Show("対象画面がアクセス数過多のため表示できていない可能性があります。" _
                                          & vbCrLf & vbCrLf _

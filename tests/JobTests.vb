@@ -120,8 +120,8 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub SearchPageWithNothingNewAndNoNext_IsLoadedAgain()
-        site.Run(dir, 10, "word=nobody", "interval=10", "action=run", "--")
+    Public Sub SearchPageWithNothingNewAndNoNext_IsLoadedAgain_ThenTheUserIsAsked()
+        Assert.Contains("message: 対象画面がアクセス数過多", site.Run(dir, 10, "word=nobody", "interval=10", "action=run", "--"))
         Assert.True(site.Requests.Where(Function(l) l.EndsWith("word=nobody&currentPage=1")).Count() >= 2)
     End Sub
 
