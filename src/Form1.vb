@@ -47,7 +47,7 @@ Public Class Form1
     ''' This starts with CRLF so that every saved ID, including the first, sits between two CRLFs.
     ''' The duplicate test in DoNext2 depends on that.
     ''' </summary>
-    Dim strText As String = vbCrLf
+    Dim collectedIds As String = vbCrLf
     Dim petaUrl As String = String.Empty
     ''' <summary>
     ''' The search page last reloaded without asking. If it fails again, the user is asked.
@@ -133,7 +133,7 @@ Public Class Form1
     Private Sub WriteUserInfo()
         ' The whole file is overwritten on every call, so a pause, the finish and the trial limit
         ' each save the full list so far.
-        File.WriteAllText("UserList.txt", strText.Trim & vbCrLf)
+        File.WriteAllText("UserList.txt", collectedIds.Trim & vbCrLf)
     End Sub
 
     ''' <summary>
@@ -456,7 +456,6 @@ Public Class Form1
         Dim doc As mshtml.HTMLDocument = Nothing
         Dim elem As mshtml.IHTMLElement = Nothing
         Dim elems As mshtml.IHTMLElementCollection = Nothing
-        ' This local shadows the field. The collected list is reached only through Me.strText.
         Dim strText As String = ""
         Try
             nextUrlElem = Nothing
@@ -493,8 +492,8 @@ Public Class Form1
 
                             '.htmlはファイルだめ
                             If strText.EndsWith(".html") = False AndAlso
-                                Me.strText.Contains(vbCrLf & strText & vbCrLf) = False Then
-                                Me.strText &= (strText & vbCrLf)
+                                Me.collectedIds.Contains(vbCrLf & strText & vbCrLf) = False Then
+                                Me.collectedIds &= (strText & vbCrLf)
                                 collectUserCount = collectUserCount + 1
                                 collectCount = collectCount + 1
 
