@@ -48,7 +48,7 @@ Public Class Form1
     ''' The duplicate test in DoNext2 depends on that.
     ''' </summary>
     Dim collectedIds As String = vbCrLf
-    Dim petaUrl As String = String.Empty
+    Dim nextPageUrl As String = String.Empty
     ''' <summary>
     ''' The search page last reloaded without asking. If it fails again, the user is asked.
     ''' </summary>
@@ -401,15 +401,15 @@ Public Class Form1
 
             '●次のユーザーへ
             If hasUrl AndAlso _
-                String.IsNullOrEmpty(petaUrl) = False Then
+                String.IsNullOrEmpty(nextPageUrl) = False Then
                 currentIndex = currentIndex + 1
                 Me.Text = String.Format(ME_TEXT, originalCurrentIndex + 1, originalMaxCount) & " Page:" & currentIndex
-                DoUrl(petaUrl)
+                DoUrl(nextPageUrl)
             Else
                 ' Moving to a new list entry resets the page counter and drops any pending "next"
                 ' URL.
                 currentIndex = 0
-                petaUrl = ""
+                nextPageUrl = ""
                 If originalMaxCount - 1 > originalCurrentIndex Then
                     originalCurrentIndex = originalCurrentIndex + 1
                     Me.Text = String.Format(ME_TEXT, originalCurrentIndex + 1, originalMaxCount)
@@ -525,7 +525,7 @@ Public Class Form1
                         nextUrlElem = elem
                         ' currentIndex is 0 on page 1, so the next page is currentIndex + 2. For
                         ' example, 0 gives currentPage=2.
-                        petaUrl = "http://www.yaplog.jp/yaplog/SearchBlogger.blog?word=" & TextBox1.Text & "&currentPage=" & (currentIndex + 2)
+                        nextPageUrl = "http://www.yaplog.jp/yaplog/SearchBlogger.blog?word=" & TextBox1.Text & "&currentPage=" & (currentIndex + 2)
                     End If
                 Next
                 elem = Nothing
@@ -546,7 +546,7 @@ Public Class Form1
                 ' False and DoNext moves on to the next list entry.
                 If (currentIndex < 91300) AndAlso reloadedUrl <> currentUrl Then
                     existsNext = True
-                    petaUrl = currentUrl
+                    nextPageUrl = currentUrl
                     reloadedUrl = currentUrl
                 Else
                     re = MessageBox.Show("対象画面がアクセス数過多のため表示できていない可能性があります。" _
@@ -560,7 +560,7 @@ Public Class Form1
                         Exit Sub
                     ElseIf (re = System.Windows.Forms.DialogResult.Retry) Then
                         existsNext = True
-                        petaUrl = currentUrl
+                        nextPageUrl = currentUrl
                     End If
                 End If
             End If
