@@ -45,7 +45,7 @@ Public Class Form1
     Dim userList() As String
     ''' <summary>
     ''' This starts with CRLF so that every saved ID, including the first, sits between two CRLFs.
-    ''' The duplicate test in DoNext2 depends on that.
+    ''' The duplicate test in ParsePage depends on that.
     ''' </summary>
     Dim collectedIds As String = vbCrLf
     Dim nextPageUrl As String = String.Empty
@@ -451,7 +451,7 @@ Public Class Form1
         End Try
     End Sub
 
-    Private Sub DoNext2()
+    Private Sub ParsePage()
         Dim existsNext As Boolean = False
         Dim doc As mshtml.HTMLDocument = Nothing
         Dim elem As mshtml.IHTMLElement = Nothing
@@ -622,7 +622,7 @@ Public Class Form1
     Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         Try
             Timer1.Enabled = False
-            DoNext2()
+            ParsePage()
         Catch ex As Exception
             DebugUtil.CatchException(ex)
         End Try
