@@ -466,7 +466,7 @@ Public Class Form1
             doc = CType(WebBrowser1.Document.DomDocument, mshtml.HTMLDocument)
             Application.DoEvents()
             Try
-                elem = CType(doc, mshtml.DispHTMLDocument).getElementById("base_footer")
+                elem = doc.getElementById("base_footer")
                 ' Scrolling to the footer makes the browser render the whole page. A page without
                 ' this element throws here, and the error is ignored.
                 elem.scrollIntoView()
@@ -477,7 +477,7 @@ Public Class Form1
             ' marks the page as possibly not loaded.
             Dim collectCount As Integer = -1
             '取得
-            elems = CType(doc, mshtml.DispHTMLDocument).getElementsByTagName("a")
+            elems = doc.getElementsByTagName("a")
             If Not elems Is Nothing Then
                 For Each elem In elems
                     strText = elem.outerHTML

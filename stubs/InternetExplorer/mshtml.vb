@@ -7,11 +7,6 @@ Imports HtmlAgilityPack
 
 Namespace mshtml
 
-    Public Interface DispHTMLDocument
-        Function getElementById(ByVal v As String) As IHTMLElement
-        Function getElementsByTagName(ByVal v As String) As IHTMLElementCollection
-    End Interface
-
     Public Interface IHTMLElementCollection
         Inherits IEnumerable
     End Interface
@@ -22,21 +17,19 @@ Namespace mshtml
     End Interface
 
     Public Class HTMLDocument
-        Implements DispHTMLDocument
-
         Private ReadOnly doc As New HtmlAgilityPack.HtmlDocument
 
         Public Sub New(ByVal html As String)
             doc.LoadHtml(html)
         End Sub
 
-        Public Function getElementById(ByVal v As String) As IHTMLElement Implements DispHTMLDocument.getElementById
+        Public Function getElementById(ByVal v As String) As IHTMLElement
             Dim node As HtmlNode = doc.GetElementbyId(v)
             If node Is Nothing Then Return Nothing
             Return New HTMLElement(node)
         End Function
 
-        Public Function getElementsByTagName(ByVal v As String) As IHTMLElementCollection Implements DispHTMLDocument.getElementsByTagName
+        Public Function getElementsByTagName(ByVal v As String) As IHTMLElementCollection
             Return New HTMLElementCollection(doc.DocumentNode.Descendants(v.ToLowerInvariant()))
         End Function
     End Class
