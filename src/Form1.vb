@@ -459,8 +459,7 @@ Public Class Form1
         Dim strText As String = ""
         Try
             nextUrlElem = Nothing
-            Dim uri As Uri = WebBrowser1.Url
-            Dim currentUrl As String = uri.ToString
+            Dim currentUrl As String = WebBrowser1.Url.ToString
 
             '最後まで見る
             doc = CType(WebBrowser1.Document.DomDocument, mshtml.HTMLDocument)
