@@ -1,7 +1,5 @@
-Imports System.Windows
 Imports System.IO
 Imports System.Text
-Imports System.Runtime.InteropServices
 
 Public Class Form1
 
