@@ -489,8 +489,8 @@ Public Class Form1
 
                             '.htmlはファイルだめ
                             If strText.EndsWith(".html") = False AndAlso
-                                Me.collectedIds.Contains(vbCrLf & strText & vbCrLf) = False Then
-                                Me.collectedIds &= (strText & vbCrLf)
+                                collectedIds.Contains(vbCrLf & strText & vbCrLf) = False Then
+                                collectedIds &= (strText & vbCrLf)
                                 collectUserCount = collectUserCount + 1
                                 collectCount = collectCount + 1
 
